@@ -3,6 +3,22 @@ Public Class SchuifPuzzelControl
     Private bord As SchuifpuzzelBord
     Public Event SpelGespeeld()
 
+    Private Sub SchuifPuzzelControl_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        bord = New SchuifpuzzelBord
+        ReDim knoppentabel(2, 2)
+        For y As Integer = 0 To 2
+            For x As Integer = 0 To 2
+                Dim knop As New Button With {.Name = x, .Tag = y, .Text = bord(x, y)}
+                AddHandler knop.Click, AddressOf knop_Click
+                knoppentabel(y, x) = knop
+                If knop.Text <> "9" Then
+                    Controls.Add(knop)
+                End If
+            Next
+        Next
+        SchuifPuzzelControl_Resize(Me, e)
+    End Sub
+
     Private Sub SchuifPuzzelControl_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' Largest square tile fitting three across the shorter side, centred; a 300 by 200 control
         ' gives h = 66, dx = 51, dy = 1.
