@@ -30,7 +30,7 @@ Public Class BordTests
     Sub VerschuifVakjeVerplaatstAlleenEenBuur()
         For Each zet In Oplossing(Waarden())
             Dim voor = Waarden()
-            Dim vast = Cellen().First(Function(p) voor(p.X * 3 + p.Y) <> "9"c AndAlso Not Buren(voor).Contains(p))
+            Dim vast = VasteTegel(voor)
             bord.verschuifVakje(vast.X, vast.Y)
             Assert.Equal(voor, Waarden())
             bord.verschuifVakje(zet.X, zet.Y)

@@ -35,7 +35,7 @@ Public Class ControlTests
     <Fact>
     Sub AlleenTegelNaastHetGatSchuift()
         Dim voor = Getoond()
-        Dim vast = Cellen().First(Function(p) voor(p.X * 3 + p.Y) <> "9"c AndAlso Not Buren(voor).Contains(p))
+        Dim vast = VasteTegel(voor)
         Knop(vast).PerformClick()
         Assert.Equal(voor, Getoond())
         Dim buur = Buren(voor).First()

@@ -14,6 +14,11 @@ Module Oplosser
         Return Cellen().Where(Function(p) Math.Abs(p.X - leeg \ 3) + Math.Abs(p.Y - leeg Mod 3) = 1)
     End Function
 
+    ' A tile that is not next to the empty cell, so cannot move.
+    Function VasteTegel(staat As String) As Point
+        Return Cellen().First(Function(p) staat(p.X * 3 + p.Y) <> "9"c AndAlso Not Buren(staat).Contains(p))
+    End Function
+
     ' The state after the tile at cell van slides into the empty cell.
     Function Verschoven(staat As String, van As Point) As String
         Dim tekens = staat.ToCharArray()
