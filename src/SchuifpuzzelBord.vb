@@ -21,8 +21,7 @@ Public Class SchuifpuzzelBord
     Public Sub InitialiseerBord()
         ' Only valid moves are applied, so the shuffled layout stays solvable.
         For i As Integer = 0 To 100000
-            Dim tijd As Date = Now
-            Dim generator As New Random(tijd.Millisecond)
+            Dim generator As New Random(Now.Millisecond)
 
             Dim x As Integer = generator.Next(0, 3)
             Dim y As Integer = generator.Next(0, 3)
@@ -87,8 +86,7 @@ Public Class SchuifpuzzelBord
         For x As Integer = 0 To 2
             For y As Integer = 0 To 2
                 ' For example cell (1, 2) must hold 6, and cell (2, 2) the empty value 9.
-                Dim geplaatst = spelbord(x, y) = x * 3 + y + 1
-                If geplaatst Then
+                If spelbord(x, y) = x * 3 + y + 1 Then
                     juist += 1
                 End If
             Next
