@@ -36,19 +36,19 @@ Public Class SchuifPuzzelControl
 
     End Sub
     Private Sub knop_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim kn = DirectCast(sender, Button)
-        Dim x As Integer = Convert.ToInt32(kn.Name)
-        Dim y As Integer = Convert.ToInt32(kn.Tag)
+        Dim geklikteKnop = DirectCast(sender, Button)
+        Dim x As Integer = Convert.ToInt32(geklikteKnop.Name)
+        Dim y As Integer = Convert.ToInt32(geklikteKnop.Tag)
         If bord.kanVakjeVerplaatstWorden(x, y) Then
             bord.verschuifVakje(x, y)
-            For Each nknop As Button In knoppentabel
-                If nknop.Text = "9" Then
-                    nknop.Text = kn.Text
+            For Each knop As Button In knoppentabel
+                If knop.Text = "9" Then
+                    knop.Text = geklikteKnop.Text
                     ' The button showing 9 is kept out of Controls, so swapping texts and
                     ' membership hides the new empty slot.
-                    Controls.Add(nknop)
-                    kn.Text = "9"
-                    Controls.Remove(kn)
+                    Controls.Add(knop)
+                    geklikteKnop.Text = "9"
+                    Controls.Remove(geklikteKnop)
                 End If
             Next
         End If
